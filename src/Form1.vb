@@ -34,10 +34,10 @@ Partial Public Class Form1
             ' URL is the root plus the bare file name and no content type is passed.
             initialiseWebServer(dirPath & "\")
             installIntoMSN(filename, "")
-            ' Me.Close raises Form1_Closing, which stops the web server, so this pause comes
-            ' before the server goes away.
+            ' Closing raises Form1_Closing, which stops the web server, so this pause comes
+            ' before the server goes away; the close itself waits until Load has returned.
             System.Threading.Thread.Sleep(300)
-            Me.Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
         Else
             Visible = True
             initialiseWebServer(contentDirectory)
