@@ -84,9 +84,9 @@ Partial Public Class Form1
 
     Public Sub getContentFiles(ByVal contentType As String)
         ' The content type is used as a subfolder of the startup folder; if that folder is
-        ' missing, GetFiles throws.
+        ' missing, nothing is listed.
         Dim di As New IO.DirectoryInfo(contentDirectory & contentType)
-        Dim aryFI As IO.FileInfo() = di.GetFiles("*.mco")
+        Dim aryFI As IO.FileInfo() = If(di.Exists, di.GetFiles("*.mco"), New IO.FileInfo() {})
         Dim fi As IO.FileInfo
 
         For Each fi In aryFI
@@ -119,8 +119,7 @@ Partial Public Class Form1
     Public Sub installIntoMSN(ByVal strContent As String, ByVal contentType As String)
         Dim messengerInstaller As New MessengerContentInstallerLibrary.MessengerContentInstaller
         strContent = strContent.Replace(" ", "%20")
-        ' Any install failure is swallowed, so the user gets no message and bulk install moves on
-        ' to the next file.
+        ' An install failure is shown to the user, and bulk install then moves on to the next file.
         Try
             If contentType = "" Then
                 messengerInstaller.InstallContent(contentURL & strContent)
@@ -128,6 +127,7 @@ Partial Public Class Form1
                 messengerInstaller.InstallContent(contentURL & contentType & "/" & strContent)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "ElviRo")
         End Try
     End Sub
 
@@ -135,7 +135,7 @@ Partial Public Class Form1
         ' With no type selected, contentType is Nothing, so this reads the startup folder itself
         ' and installIntoMSN builds root-level URLs.
         Dim di As New IO.DirectoryInfo(contentDirectory & contentType)
-        Dim aryFI As IO.FileInfo() = di.GetFiles("*.mco")
+        Dim aryFI As IO.FileInfo() = If(di.Exists, di.GetFiles("*.mco"), New IO.FileInfo() {})
         Dim fi As IO.FileInfo
         Dim mf As New frmProgress()
         ' With Step set to 1, the bar is full after the last file; an empty folder gives a maximum
@@ -167,7 +167,7 @@ Partial Public Class Form1
         assoc.ContentType = "application/mco"
         assoc.FullName = "MSN Messenger 7 Content File"
         assoc.ProperName = "MCO File"
-        assoc.AddCommand("open", contentDirectory & "elviRo.exe %1")
+        assoc.AddCommand("open", """" & contentDirectory & "elviRo.exe"" %1")
         ' Removing first makes Associate replace any existing registration for the extension.
         assoc.Remove()
         assoc.Create()
@@ -181,7 +181,7 @@ Partial Public Class Form1
         assoc.ProperName = "MCO File"
         ' The same settings as handleAssociation are used, so Remove clears that same
         ' registration.
-        assoc.AddCommand("open", contentDirectory & "elviRo.exe %1")
+        assoc.AddCommand("open", """" & contentDirectory & "elviRo.exe"" %1")
         assoc.Remove()
     End Sub
 

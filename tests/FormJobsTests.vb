@@ -105,11 +105,9 @@ Public Class FormJobsTests
     End Sub
 
     <Fact>
-    Public Sub ServerAnswers404AndFailedInstallIsSwallowed()
+    Public Sub ServerAnswers404ForAMissingFile()
         Dim missing As WebException = Assert.Throws(Of WebException)(Function() New WebClient().DownloadData("http://127.0.0.1:8001/Winks/none.mco"))
         Assert.Equal(HttpStatusCode.NotFound, CType(missing.Response, HttpWebResponse).StatusCode)
-        form.installIntoMSN("none.mco", "Winks")
-        Assert.False(File.Exists(Path.Combine(store, "none.mco")))
     End Sub
 
     <Fact>
@@ -123,11 +121,14 @@ Public Class FormJobsTests
 
     <Fact>
     Public Sub AssociateRegistersMcoFiles()
+        ' Installed in a folder whose path has a space, the program's path is quoted in the command.
+        Dim installed As String = Path.Combine(root, "Program Files") & Path.DirectorySeparatorChar
+        GetType(Form1).GetField("contentDirectory", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(form, installed)
         Control(form, "mnuAssociate").PerformClick()
         Assert.Equal("MCO File", Registry.GetValue("HKEY_CLASSES_ROOT\.mco", "", Nothing))
         Assert.Equal("application/mco", Registry.GetValue("HKEY_CLASSES_ROOT\.mco", "Content Type", Nothing))
         Assert.Equal("MSN Messenger 7 Content File", Registry.GetValue("HKEY_CLASSES_ROOT\MCO File", "", Nothing))
-        Assert.Equal(root & Path.DirectorySeparatorChar & "elviRo.exe %1", Registry.GetValue("HKEY_CLASSES_ROOT\MCO File\shell\open\command", "", Nothing))
+        Assert.Equal("""" & installed & "elviRo.exe"" %1", Registry.GetValue("HKEY_CLASSES_ROOT\MCO File\shell\open\command", "", Nothing))
     End Sub
 
     <Fact>
